@@ -11,6 +11,13 @@ Module basLog
     Private szMachineIP As String = host.AddressList.GetValue(0).ToString()
     Private szMachineName As String = host.HostName.ToString
 
+    ''' <summary>
+    ''' This machine's address, as the log rows carry it.
+    ''' </summary>
+    Public Function GetIPAddress() As String
+        Return szMachineIP
+    End Function
+
     Public Enum CRUDType
         Create = 1
         Read = 2
@@ -116,7 +123,7 @@ Module basLog
             SQL.AppendFormat("VALUES ('{0}', '{1}', '{2}', '{3}', '{4}', '{5}', {6}, '{7}', '{8}')", _
             Replace(Trim(szAction), "'", "''"), Replace(Trim(szTableName), "'", "''"), Replace(gszUserID, "'", "''"), Now, Replace(szKeyValue, "'", "''"), FixQuotes(szTextValue), _
             nPersonID, szMachineName, szMachineIP)
-            SQLInsert(SQL.ToString)
+            SQLInsert(SQL.ToString, 0)
         Catch ex As Exception
             DisplayError(gszConnectionstring, ObjectName, "LogMessage", "Loc1", ex.Message, SQL.ToString())
         End Try
@@ -154,7 +161,7 @@ Module basLog
                    nPersonID, szMachineName, szMachineIP, nVisitID)
             End If
 
-            SQLInsert(SQL.ToString)
+            SQLInsert(SQL.ToString, 0)
         Catch ex As Exception
             DisplayError(gszConnectionstring, ObjectName, "LogMessage", "Loc1", ex.Message, SQL.ToString())
         End Try

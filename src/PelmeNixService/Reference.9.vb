@@ -661,12 +661,4 @@ Namespace PelmeNixService
         Inherits clsRespirationFields
     End Class
     
-    <System.CodeDom.Compiler.GeneratedCodeAttribute("System.Runtime.Serialization", "4.0.0.0"),  _
-     System.Diagnostics.DebuggerStepThroughAttribute(),  _
-     System.Runtime.Serialization.DataContractAttribute(Name:="clsOximetry", [Namespace]:="http://schemas.datacontract.org/2004/07/PelmeNixService"),  _
-     System.SerializableAttribute()>  _
-    Public Class clsOximetry
-        Inherits clsOximetryFields
-    End Class
-    
 End Namespace
