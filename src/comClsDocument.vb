@@ -744,6 +744,7 @@ Public Class comClsDocument
                     .Append("DocumentLink.IsLive, DocumentLink.RemovedFromLive, DocumentLink.SetAsLive,").AppendLine()
                     .Append("MasterID,RevisionID,OriginalID,DocCurrentUser").AppendLine()
                     .Append("FROM Document Inner Join DocumentLink on Document.DocID = DocumentLink.DocID").AppendLine()
+                    .Append("LEFT JOIN DocumentXml ON Document.DocID = DocumentXml.DocID").AppendLine()
                     .Append("LEFT JOIN DocArchiveBatch ON Document.ArchiveBatchID = DocArchiveBatch.BatchID").AppendLine()
                     .AppendFormat("WHERE ((DocumentLink.DocQualifierID = '{0}'", szSearchstring.nAppointID).AppendLine()
                     .AppendFormat("AND DocumentLink.DocCatID = {0})", CInt(Doc_Category_Type.Appointments)).AppendLine()
@@ -883,7 +884,7 @@ Public Class comClsDocument
                 .Append("Document.DocDate, Document.DocScanDate, Document.DocNote, Document.CreatedDate, Document.CreatedUser, ")
                 .Append("Document.LastUpdateDate, Document.LastUpdateUser, Document.DocLedgerPosition, ")
                 .Append("Document.CompanyType,Document.EHRControlID,DocArchiveBatch.TargetPath,ArchiveBatchID,")
-                .Append("DocumentXml.XmlStringCompressed,DocumentXml.TextEncoding,DocumentXml.CompressedPrefix,DocumentXml.CompressedSuffix,DocumentXml.CompressionEncrypted,DocumentXml.CompressionRatio,").AppendLine()
+                .Append("DocumentXml.XmlString,DocumentXml.XmlStringCompressed,DocumentXml.TextEncoding,DocumentXml.CompressedPrefix,DocumentXml.CompressedSuffix,DocumentXml.CompressionEncrypted,DocumentXml.CompressionRatio,").AppendLine()
                 .Append("DocumentLink.IsLive, DocumentLink.RemovedFromLive, DocumentLink.SetAsLive,").AppendLine()
                 .Append("OriginalID,RevisionID,MasterID,IsPrivate,DocCurrentUser,RequiresApproval").AppendLine()
                 .Append("FROM Document ").AppendLine()
@@ -940,6 +941,7 @@ Public Class comClsDocument
                     m_DocumentFields.nOriginalID = Val(dr("OriginalID").ToString)
                     m_DocumentFields.nRevisionID = Val(dr("RevisionID").ToString)
                     m_DocumentFields.nMasterID = Val(dr("MasterID").ToString)
+                    m_DocumentFields.szXmlString = FixQuotes(dr("XmlString").ToString)
                     m_DocumentFields.nXmlStringCompressed = Val(dr("XmlStringCompressed").ToString)
                     m_DocumentFields.szTextEncoding = dr("TextEncoding").ToString
                     m_DocumentFields.szCompressedPrefix = dr("CompressedPrefix").ToString
