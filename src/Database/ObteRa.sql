@@ -207,12 +207,12 @@ INSERT INTO CompanyStylesheets (StylesheetName, XSLtext) VALUES ('Exam Document'
 '<?xml version="1.0" encoding="utf-8"?>
 <xsl:stylesheet version="1.0" xmlns:xsl="http://www.w3.org/1999/XSL/Transform">
   <xsl:output method="html" indent="yes"/>
-  <xsl:template match="/*">
+  <xsl:template match="/">
     <html>
-      <head><title><xsl:value-of select="local-name()"/></title></head>
+      <head><title><xsl:value-of select="local-name(*)"/></title></head>
       <body>
-        <h1><xsl:value-of select="local-name()"/></h1>
-        <xsl:apply-templates select="*"/>
+        <h1><xsl:value-of select="local-name(*)"/></h1>
+        <xsl:apply-templates select="*/*"/>
       </body>
     </html>
   </xsl:template>
