@@ -1752,7 +1752,7 @@ Public Class comClsDocument
                     If szXMLEncoded.Length > 0 Then
                         Dim msitemBlob As New System.IO.MemoryStream
                         Dim StringToByte() As Byte
-                        StringToByte = Convert.FromBase64String(szXMLEncoded)
+                        StringToByte = Convert.FromBase64String(New comClsCompression().DecompressXml(szXMLEncoded))
                         msitemBlob.Write(StringToByte, 0, StringToByte.Length)
                         'Write the results as XML to a temp file
                         '6/21/10 - If file doesn't properly save, will put program in endless loop trying to lock file when used in clsdoccontrol.UploadDocuments
@@ -1835,7 +1835,7 @@ Public Class comClsDocument
                         Dim msReturn As New System.IO.MemoryStream
 
                         Dim StringToByte() As Byte
-                        StringToByte = Convert.FromBase64String(szReturn)
+                        StringToByte = Convert.FromBase64String(New comClsCompression().DecompressXml(szReturn))
                         msReturn.Write(StringToByte, 0, StringToByte.Length)
                         '6/21/10 - If file doesn't properly save, will put program in endless loop trying to lock file when used in clsdoccontrol.UploadDocuments
                         Dim fs As System.IO.FileStream = System.IO.File.OpenWrite(TargetFileName)
