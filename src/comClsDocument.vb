@@ -673,15 +673,16 @@ Public Class comClsDocument
                     GetChartDocumentTable = SQLSelectDT(szSql.ToString, ObjectName, "GetChartDocumentTable")
                 Else
                     With szSql
-                        .Append("SELECT DISTINCT Document.DocID,DocName,").AppendLine()
+                        .Append("SELECT DISTINCT Document.DocID,Document.DocName,").AppendLine()
                         .Append("DocFilename,DocDate,DocScanDate,DocNote,").AppendLine()
                         .Append("Document.CreatedDate,Document.CreatedUser,Document.LastUpdateDate,").AppendLine()
-                        .Append("LastUpdateUser,DocLedgerPosition,CompanyType,DocSourceType,EHRControlID,DocStatus,RequiresApproval,DocArchiveBatch.TargetPath,").AppendLine()
+                        .Append("LastUpdateUser,Document.DocLedgerPosition,CompanyType,DocSourceType,EHRControlID,DocStatus,RequiresApproval,DocArchiveBatch.TargetPath,").AppendLine()
                         .Append("DocumentLink.IsLive, DocumentLink.RemovedFromLive, DocumentLink.SetAsLive,").AppendLine()
                         .Append("MasterID,RevisionID,OriginalID,DocCurrentUser").AppendLine()
                         .Append(" FROM Document").AppendLine()
+                        .Append(" LEFT JOIN DocumentLink ON Document.DocID = DocumentLink.DocID").AppendLine()
                         .Append(" LEFT JOIN DocArchiveBatch ON Document.ArchiveBatchID = DocArchiveBatch.BatchID").AppendLine()
-                        .AppendFormat(" WHERE DocID = {0}", szSearchstring.nDocID).AppendLine()
+                        .AppendFormat(" WHERE Document.DocID = {0}", szSearchstring.nDocID).AppendLine()
                     End With
 
                     Select Case Form_Mode
@@ -799,7 +800,7 @@ Public Class comClsDocument
                 Else
                     Dim szSQLstring As String
 
-                    szSQLstring = "SELECT Document.DocID,DocName,DocFilename,DocDate,DocScanDate,DocNote,Document.CreatedDate,Document.CreatedUser,Document.LastUpdateDate,LastUpdateUser,DocLedgerPosition,CompanyType,DocumentXml.xmlstring,DocSourceType,EHRControlID,DocStatus,RequiresApproval,DocArchiveBatch.TargetPath,DocCurrentUser FROM Document LEFT JOIN DocumentXml on Document.DocID = DocumentXml.DocID LEFT JOIN DocArchiveBatch ON Document.ArchiveBatchID = DocArchiveBatch.BatchID WHERE DocID = " & szSearchstring.nDocID
+                    szSQLstring = "SELECT Document.DocID,DocName,DocFilename,DocDate,DocScanDate,DocNote,Document.CreatedDate,Document.CreatedUser,Document.LastUpdateDate,LastUpdateUser,DocLedgerPosition,CompanyType,DocumentXml.xmlstring,DocSourceType,EHRControlID,DocStatus,RequiresApproval,DocArchiveBatch.TargetPath,DocCurrentUser FROM Document LEFT JOIN DocumentXml on Document.DocID = DocumentXml.DocID LEFT JOIN DocArchiveBatch ON Document.ArchiveBatchID = DocArchiveBatch.BatchID WHERE Document.DocID = " & szSearchstring.nDocID
 
                     GetDocumentTable = SQLSelectDT(szSQLstring, ObjectName, "GetDocumentTable")
 

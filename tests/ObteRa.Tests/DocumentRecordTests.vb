@@ -115,6 +115,9 @@ Public Class DocumentRecordTests
         Assert.Equal({oPublic.DocumentID}, DocIDs(oPublic.GetChartDocumentTable(Search, Public_Or_Private_Mode.PublicAndPrivate)))
         Assert.Empty(DocIDs(oPublic.GetChartDocumentTable(Search, Public_Or_Private_Mode.IsPrivate)))
         Assert.Equal(oPublic.DocumentFilename, oPublic.GetDocumentTable(Search).Rows(0)("DocFilename"))
+        Search.nDocCatID = PelmeNixService.basConstantsDocLinkCategoryEnum.C_NONE
+        Assert.Equal({oPrivate.DocumentID}, DocIDs(oPublic.GetChartDocumentTable(New Search_String With {.nDocID = oPrivate.DocumentID}, Public_Or_Private_Mode.IsPrivate)))
+        Assert.Equal(ExamXml, oPublic.GetDocumentTable(Search).Rows(0)("xmlstring"))
 
         Search = New Search_String
         Search.nVisitID = nVisit
