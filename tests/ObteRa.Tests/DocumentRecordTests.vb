@@ -19,7 +19,7 @@ Public Class DocumentRecordTests
             Assert.Equal("tester", .Item("CreatedUser"))
         End With
         Assert.Equal(ExamXml, Scalar("SELECT XmlString FROM DocumentXml WHERE DocID = @p0", oDocument.DocumentID))
-        Dim dtLog As DataTable = Rows("SELECT TableName FROM SystemLog WHERE Action = 'CREATE' AND KeyValue = @p0 AND TableName LIKE 'Document%' ORDER BY ID", CStr(oDocument.DocumentID))
+        Dim dtLog As DataTable = Rows("SELECT TableName FROM SystemLog WHERE Action = 'CREATE' AND KeyValue = @p0 AND TableName IN ('Document', 'DocumentXml') ORDER BY ID", CStr(oDocument.DocumentID))
         Assert.Equal({"Document", "DocumentXml"}, dtLog.Rows.Cast(Of DataRow).Select(Function(dr) CStr(dr("TableName"))).ToArray())
     End Sub
 
@@ -51,7 +51,7 @@ Public Class DocumentRecordTests
         Assert.True(oDocument.UpdateDocument())
         Assert.Equal("changed", Scalar("SELECT DocNote FROM Document WHERE DocID = @p0", oDocument.DocumentID))
         Assert.Equal("<exam>v2</exam>", Scalar("SELECT XmlString FROM DocumentXml WHERE DocID = @p0", oDocument.DocumentID))
-        Assert.Equal(2L, Scalar("SELECT COUNT(*) FROM SystemLog WHERE Action = 'UPDATE' AND KeyValue = @p0", CStr(oDocument.DocumentID)))
+        Assert.Equal(2L, Scalar("SELECT COUNT(*) FROM SystemLog WHERE Action = 'UPDATE' AND KeyValue = @p0 AND TableName IN ('Document', 'DocumentXml')", CStr(oDocument.DocumentID)))
 
         oDocument.UnlockDocument()
         Assert.Equal("", Scalar("SELECT DocCurrentUser FROM Document WHERE DocID = @p0", oDocument.DocumentID))
@@ -81,7 +81,7 @@ Public Class DocumentRecordTests
         Next
         Assert.False(File.Exists(oDocument.DocumentPath & oDocument.DocumentFilename))
         Assert.Equal("tester", Scalar("SELECT DeleteUserID FROM DocDelete WHERE DocFileName = @p0", oDocument.DocumentFilename))
-        Assert.Equal(4L, Scalar("SELECT COUNT(*) FROM SystemLog WHERE Action = 'DELETE' AND KeyValue = @p0", CStr(nDocID)))
+        Assert.Equal(4L, Scalar("SELECT COUNT(*) FROM SystemLog WHERE Action = 'DELETE' AND KeyValue = @p0 AND TableName IN ('DocumentLink', 'FTPFILE', 'DocumentXml', 'Document')", CStr(nDocID)))
 
         Dim nLinkID As Integer = Link(nDocID, "EXAM", Doc_Category_Type.Charts, "2")
         Assert.True(oDocument.DeleteDocumentLink(nLinkID))
@@ -151,10 +151,16 @@ Public Class DocumentRecordTests
 
     <Fact>
     Public Sub GetNewID_SeedsAnEmptyCounterAndAdvancesIt()
+        Dim nNext As Object = Scalar("SELECT MAX(NextID) FROM NextMenuID")
         Execute("DELETE FROM NextMenuID")
-        Assert.Equal(1, GetNewID(gszConnectionstring, "NextMenuID"))
-        Assert.Equal(2, GetNewID(gszConnectionstring, "NextMenuID"))
-        Assert.Equal(3, Scalar("SELECT NextID FROM NextMenuID"))
+        Try
+            Assert.Equal(1, GetNewID(gszConnectionstring, "NextMenuID"))
+            Assert.Equal(2, GetNewID(gszConnectionstring, "NextMenuID"))
+            Assert.Equal(3, Scalar("SELECT NextID FROM NextMenuID"))
+        Finally
+            ' The categories other tests made keep their numbers.
+            If Not IsDBNull(nNext) Then Execute("UPDATE NextMenuID SET NextID = @p0", Math.Max(CInt(nNext), 3))
+        End Try
     End Sub
 
     <Fact>

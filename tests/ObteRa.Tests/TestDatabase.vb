@@ -28,37 +28,32 @@ Friend Module TestDatabase
     End Function
 
     Public Function Execute(szSql As String, ParamArray Values As Object()) As Integer
-        Using cn As New SqlConnection(ConnectionString), cmd As SqlCommand = MakeCommand(cn, szSql, Values)
-            cn.Open()
-            Return cmd.ExecuteNonQuery()
-        End Using
+        Return Run(szSql, Values, Function(cmd) cmd.ExecuteNonQuery())
     End Function
 
     Public Function Rows(szSql As String, ParamArray Values As Object()) As DataTable
-        Using cn As New SqlConnection(ConnectionString), cmd As SqlCommand = MakeCommand(cn, szSql, Values)
-            Dim dt As New DataTable
-            cn.Open()
-            dt.Load(cmd.ExecuteReader())
-            Return dt
-        End Using
+        Return Run(szSql, Values, Function(cmd)
+                                      Dim dt As New DataTable
+                                      dt.Load(cmd.ExecuteReader())
+                                      Return dt
+                                  End Function)
     End Function
 
     Public Function Scalar(szSql As String, ParamArray Values As Object()) As Object
-        Using cn As New SqlConnection(ConnectionString), cmd As SqlCommand = MakeCommand(cn, szSql, Values)
-            cn.Open()
-            Return cmd.ExecuteScalar()
-        End Using
+        Return Run(szSql, Values, Function(cmd) cmd.ExecuteScalar())
     End Function
 
     ''' <summary>
     ''' Values bind to @p0, @p1, ... in order.
     ''' </summary>
-    Private Function MakeCommand(cn As SqlConnection, szSql As String, Values As Object()) As SqlCommand
-        Dim cmd As New SqlCommand(szSql, cn)
-        For i As Integer = 0 To Values.Length - 1
-            cmd.Parameters.AddWithValue("@p" & i, Values(i))
-        Next
-        Return cmd
+    Private Function Run(Of T)(szSql As String, Values As Object(), Work As Func(Of SqlCommand, T)) As T
+        Using cn As New SqlConnection(ConnectionString), cmd As New SqlCommand(szSql, cn)
+            For i As Integer = 0 To Values.Length - 1
+                cmd.Parameters.AddWithValue("@p" & i, Values(i))
+            Next
+            cn.Open()
+            Return Work(cmd)
+        End Using
     End Function
 
     ''' <summary>
