@@ -139,7 +139,7 @@ Public Class TdsSession
         Dim nRequested As Integer = BitConverter.ToInt32(Login, 8)
         If nRequested >= 512 AndAlso nRequested <= 32767 Then PacketSize = nRequested
         Reply.WriteEnvChange(1, Encoding.Unicode.GetBytes("ObteRa"), Encoding.Unicode.GetBytes("master"), True)
-        Reply.WriteEnvChange(7, New Byte() {&H9, &H4, &HD0, &H0, &H34}, New Byte() {}, False)
+        Reply.WriteEnvChange(7, Collation, New Byte() {}, False)
         ' LOGINACK: SQL_TSQL, TDS 7.4, program name, version 11.0.
         Dim Name As Byte() = Encoding.Unicode.GetBytes("Microsoft SQL Server")
         Reply.WriteByte(&HAD)

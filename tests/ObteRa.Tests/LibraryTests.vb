@@ -64,11 +64,19 @@ Public Class LibraryTests
         Assert.Equal("", oCompression.CompressFile(New FileInfo(szCompressed), ""))
     End Sub
 
-    <Fact>
-    Public Sub DecompressXml_UnwrapsOnlyCompressedText()
+    ''' <summary>
+    ''' Set up as the library's callers set one up: utf-8, between <COMPRESSED> tags.
+    ''' </summary>
+    Private Shared Function NewCompressedString() As comClsCompressedString
         Dim oString As New comClsCompressedString(Encoding.UTF8)
         oString.PrefixForCompressedString = "<COMPRESSED>"
         oString.SuffixForCompressedString = "</COMPRESSED>"
+        Return oString
+    End Function
+
+    <Fact>
+    Public Sub DecompressXml_UnwrapsOnlyCompressedText()
+        Dim oString As comClsCompressedString = NewCompressedString()
         oString.UnCompressed = "<exam>O'Brien</exam>"
         Dim oCompression As New comClsCompression
         Assert.Equal("<exam>O'Brien</exam>", oCompression.DecompressXml(oString.Compressed))
@@ -79,9 +87,7 @@ Public Class LibraryTests
 
     <Fact>
     Public Sub CompressedString_RoundTripsAndRejectsOtherText()
-        Dim oString As New comClsCompressedString(Encoding.UTF8)
-        oString.PrefixForCompressedString = "<COMPRESSED>"
-        oString.SuffixForCompressedString = "</COMPRESSED>"
+        Dim oString As comClsCompressedString = NewCompressedString()
         Dim szText As String = "Größe " & New String("a"c, 400)
         oString.UnCompressed = szText
         Dim szCompressed As String = oString.Compressed
@@ -89,9 +95,7 @@ Public Class LibraryTests
         Assert.EndsWith("</COMPRESSED>", szCompressed)
         Assert.True(oString.Compressed_Size > 0 AndAlso oString.Compressed_Size < szText.Length)
 
-        Dim oBack As New comClsCompressedString(Encoding.UTF8)
-        oBack.PrefixForCompressedString = "<COMPRESSED>"
-        oBack.SuffixForCompressedString = "</COMPRESSED>"
+        Dim oBack As comClsCompressedString = NewCompressedString()
         oBack.Compressed = szCompressed
         Assert.Equal(szText, oBack.UnCompressed)
         Assert.Equal(CLng(Encoding.UTF8.GetByteCount(szText)), oBack.UnCompressed_Size)
