@@ -153,7 +153,7 @@ Module basLog
                     nPersonID, szMachineName, szMachineIP, nVisitID).AppendLine()
                 ' The text is escaped with FixQuotes here exactly as in the inserted values, so a
                 ' stored row compares equal to the new one.
-                SQL.AppendFormat("WHERE NOT EXISTS (SELECT * FROM SystemLog WHERE Action = 'ALERT' AND VisitID = {0} AND PersonID = {1} AND TextValue = '{2}' AND UserID = '{3}')", nVisitID, nPersonID, FixQuotes(szTextValue), Replace(UserID, "'", "''")).AppendLine()
+                SQL.AppendFormat("WHERE NOT EXISTS (SELECT * FROM SystemLog WHERE Action = 'ALERT' AND VisitID = {0} AND PersonID = {1} AND TextValue = '{2}' AND UserID = '{3}')", nVisitID, nPersonID, FixQuotes(szTextValue), Replace(gszUserID, "'", "''")).AppendLine()
             Else
                 SQL.Append("INSERT INTO SystemLog (Action, TableName, UserID, ActionDate, KeyValue, TextValue, PersonID, MachineName, MachineIP,VisitID)").AppendLine()
                 SQL.AppendFormat("VALUES ('{0}', '{1}', '{2}', '{3}', '{4}', '{5}', {6}, '{7}', '{8}',{9})", _

@@ -136,6 +136,7 @@ Module basNewID
 
         Catch ex As Exception
 
+            If dr IsNot Nothing Then dr.Close()
             DisplayError(ex, "", SQL.ToString())
             GetNewID = -1
         End Try
@@ -179,7 +180,7 @@ Module basNewID
                         NewId = dr.Item("NextID")
                     Else
 
-                        SQL = "INSERT INTO " & gszIndexDB & ".dbo." & Trim(szTableName) & " (NextID) VALUES (" & NoOfIDs + 1 & ")"
+                        SQL = "INSERT INTO " & gszIndexDB & ".dbo." & Trim(szTableName) & " (NextID) VALUES (1)"
                         SQLInsert(SQL, 1, gszIndexDB, "Insert NextID", 0, "basNewID", "GetNewIDMultiple")
                         NewId = 1
 

@@ -914,6 +914,7 @@ Module basSQLProcedures
                         Dim objCommand As New SqlCommand(SQL, objConnection)
                         Dim objAdapter As New SqlDataAdapter
                         objAdapter.SelectCommand = objCommand
+                        dt.Clear()
                         objAdapter.Fill(dt)
                         ' Runs only after Fill succeeded. If it throws, the read counts as failed
                         ' and is retried. After a second failure Nothing is returned even though
@@ -964,7 +965,7 @@ Module basSQLProcedures
 
         Try
 
-            Using objConnection As New SqlConnection(gszConnectionstring)
+            Dim objConnection As New SqlConnection(gszConnectionstring)
 
                 Do
                     Try
@@ -976,7 +977,8 @@ Module basSQLProcedures
                         Dim CMD As New SqlCommand(SQL, objConnection)
 
                         Dim r As SqlDataReader
-                        r = CMD.ExecuteReader
+                        ' The reader keeps the connection open and closes it when it is closed.
+                        r = CMD.ExecuteReader(CommandBehavior.CloseConnection)
 
                         'Return record(s)
                         Return r
@@ -986,6 +988,7 @@ Module basSQLProcedures
                         'Error handling logic resides here, try X number times, after which displays error to user
                         If _Iter < 1 Then
                             _Iter = _Iter + 1
+                            objConnection.Close()
                         Else
                             'Loc1
                             objConnection.Close()
@@ -995,12 +998,9 @@ Module basSQLProcedures
                             Return Nothing
                             'Error code displayed to user for the second and final time!
                         End If
-                    Finally
-                        objConnection.Close()
                     End Try
 
                 Loop
-            End Using
         Catch ex As Exception
             basError.DisplayError(ex, "", "")
             Return Nothing
@@ -1022,7 +1022,7 @@ Module basSQLProcedures
 
         Try
 
-            Using objConnection As New SqlConnection(gszConnectionstring)
+            Dim objConnection As New SqlConnection(gszConnectionstring)
 
                 Do
                     Try
@@ -1032,7 +1032,8 @@ Module basSQLProcedures
                         Dim CMD As New SqlCommand(SQL, objConnection)
 
                         Dim r As SqlDataReader
-                        r = CMD.ExecuteReader
+                        ' The reader keeps the connection open and closes it when it is closed.
+                        r = CMD.ExecuteReader(CommandBehavior.CloseConnection)
 
                         'Return record(s)
                         Return r
@@ -1042,6 +1043,7 @@ Module basSQLProcedures
                         'Error handling logic resides here, try X number times, after which displays error to user
                         If _Iter < 1 Then
                             _Iter = _Iter + 1
+                            objConnection.Close()
                         Else
                             'Loc1
                             basError.DisplayError(ex, "Loc1", SQL.ToString)
@@ -1049,12 +1051,9 @@ Module basSQLProcedures
                             Return Nothing
                             'Error code displayed to user for the second and final time!
                         End If
-                    Finally
-                        objConnection.Close()
                     End Try
 
                 Loop
-            End Using
         Catch ex As Exception
             basError.DisplayError(ex, "", "")
             Return Nothing

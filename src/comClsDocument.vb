@@ -1627,10 +1627,10 @@ Public Class comClsDocument
                         StringToByte = Convert.FromBase64String(CompressedString.UnCompressed)
                         msReturn.Write(StringToByte, 0, StringToByte.Length)
                         '6/21/10 - If file doesn't properly save, will put program in endless loop trying to lock file when used in clsdoccontrol.UploadDocuments
-                        Dim fs As System.IO.FileStream = System.IO.File.OpenWrite(TargetFileName)
-                        msReturn.WriteTo(fs)
-                        fs.Flush()
-                        fs.Close()
+                        Using fs As System.IO.FileStream = System.IO.File.Create(TargetFileName)
+                            msReturn.WriteTo(fs)
+                            fs.Flush()
+                        End Using
 
                         Return True
                     Else
@@ -1839,10 +1839,10 @@ Public Class comClsDocument
                         StringToByte = Convert.FromBase64String(New comClsCompression().DecompressXml(szReturn))
                         msReturn.Write(StringToByte, 0, StringToByte.Length)
                         '6/21/10 - If file doesn't properly save, will put program in endless loop trying to lock file when used in clsdoccontrol.UploadDocuments
-                        Dim fs As System.IO.FileStream = System.IO.File.OpenWrite(TargetFileName)
-                        msReturn.WriteTo(fs)
-                        fs.Flush()
-                        fs.Close()
+                        Using fs As System.IO.FileStream = System.IO.File.Create(TargetFileName)
+                            msReturn.WriteTo(fs)
+                            fs.Flush()
+                        End Using
                         RetrieveImageFromImageStore = True
 
                     End If
@@ -2227,6 +2227,7 @@ Public Class comClsDocument
 
 
         Catch ex As Exception
+            DeleteDocument = False
             MsgBox(ex.ToString)
         End Try
     End Function

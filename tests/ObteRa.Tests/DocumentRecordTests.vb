@@ -37,6 +37,14 @@ Public Class DocumentRecordTests
         Assert.Equal(ExamXml, oLoaded.XmlString)
         Assert.Equal(ExamXml, oLoaded.XmlStringRaw)
 
+        ' Both forms of SQLSelectDR hand back a reader that can still be read.
+        Dim szSql As String = "SELECT DocFileName FROM Document WHERE DocID = " & oSaved.DocumentID
+        For Each dr As System.Data.SqlClient.SqlDataReader In {SQLSelectDR(szSql), SQLSelectDR(szSql, "Tests", "LoadDocument")}
+            Assert.True(dr.Read())
+            Assert.Equal(oSaved.DocumentFilename, dr("DocFileName"))
+            dr.Close()
+        Next
+
         Assert.False(oLoaded.GetDocument(-5))
         Assert.Equal(0, oLoaded.DocumentID)
         Assert.Equal("", oLoaded.DocumentName)

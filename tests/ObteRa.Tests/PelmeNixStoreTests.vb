@@ -17,12 +17,16 @@ Public Class PelmeNixStoreTests
     Public Sub WebServiceStore_SavesRetrievesRenamesAndDeletes()
         Dim oDocument As New comClsDocument(NewDocument("EXAM").DocumentID)
         Assert.Equal(oDocument.DocumentFilename, oDocument.SaveImageToImageStore(oDocument.DocumentFilename, New StringBuilder(ExamXml)))
+        ' The targets already hold a longer file: retrieving replaces it whole.
         Dim szTarget As String = oDocument.GetDocTempFilename(oDocument.DocumentFilename)
+        File.WriteAllText(szTarget, New String("x"c, 4000))
         Assert.True(oDocument.RetrieveImageFromImageStore(szTarget))
+        Assert.Equal(File.ReadAllBytes(InStore(oDocument.DocumentFilename)), File.ReadAllBytes(szTarget))
         Assert.Equal(ExamXml, File.ReadAllText(New comClsCompression().DecompressFile(szTarget)))
 
         oDocument.SaveImageToImageStore(oDocument.DocumentName, New StringBuilder(ExamXml))
         Dim szXml As String = basTempFiles.GetTempFileName(".xml")
+        File.WriteAllText(szXml, New String("x"c, 4000))
         Assert.True(oDocument.RetrieveImageFromImageStore(szXml, False))
         Assert.Equal(ExamXml, File.ReadAllText(szXml))
         Dim szHtml As String = basTempFiles.GetTempFileName(".htm")
