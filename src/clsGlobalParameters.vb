@@ -69,26 +69,26 @@ Public Class clsGlobalParameters
                     .OpenTimeout = TimeSpan.FromMinutes(10)
                     .ReceiveTimeout = TimeSpan.FromMinutes(10)
                     .SendTimeout = TimeSpan.FromMinutes(10)
-                    .AllowCookies = "false"
-                    .BypassProxyOnLocal = "false"
+                    .AllowCookies = False
+                    .BypassProxyOnLocal = False
                     .HostNameComparisonMode = HostNameComparisonMode.StrongWildcard
                     ' With Buffered transfer WCF requires MaxBufferSize to equal
-                    ' MaxReceivedMessageSize. Both are set to Int32.MaxValue.
-                    .MaxBufferSize = "2147483647"
-                    .MaxBufferPoolSize = "2147483647"
-                    .MaxReceivedMessageSize = "2147483647"
+                    ' MaxReceivedMessageSize. Both are set to Integer.MaxValue.
+                    .MaxBufferSize = Integer.MaxValue
+                    .MaxBufferPoolSize = Integer.MaxValue
+                    .MaxReceivedMessageSize = Integer.MaxValue
                     .MessageEncoding = WSMessageEncoding.Text
                     .TextEncoding = System.Text.Encoding.UTF8
                     .TransferMode = TransferMode.Buffered
-                    .UseDefaultWebProxy = "false"
+                    .UseDefaultWebProxy = False
                     With .ReaderQuotas
                         ' Nesting deeper than 64 levels is rejected. MaxBytesPerRead and
                         ' MaxNameTableCharCount stay at the WCF defaults.
-                        .MaxDepth = "64"
-                        .MaxStringContentLength = "2147483647"
-                        .MaxArrayLength = "2147483647"
-                        .MaxBytesPerRead = "4096"
-                        .MaxNameTableCharCount = "16384"
+                        .MaxDepth = 64
+                        .MaxStringContentLength = Integer.MaxValue
+                        .MaxArrayLength = Integer.MaxValue
+                        .MaxBytesPerRead = 4096
+                        .MaxNameTableCharCount = 16384
                     End With  'ReaderQuotas
                     With .Security
                         ' Transport security requires an https address, so an http: URL is
@@ -108,14 +108,13 @@ Public Class clsGlobalParameters
                 Else
                     gPelmeNixService = New PelmeNixService.iPelmeNixHttpClient(PelmeNixBinding, New EndpointAddress(gszPelmeNixServiceUrl))
                 End If
-                Dim lbValue As Boolean = True
                 ' Case-insensitive match anywhere in the URL, not just at the start. An empty URL
                 ' gets a client but leaves bGIUseWebService False.
-                If lbValue = (InStr(gszPelmeNixServiceUrl.ToLower(), "http:") > 0) Then
+                If InStr(gszPelmeNixServiceUrl.ToLower(), "http:") > 0 Then
                     bGIUseWebService = True
                 Else
                     ' "https:" does not contain "http:", so it needs its own check.
-                    If lbValue = (InStr(gszPelmeNixServiceUrl.ToLower(), "https:") > 0) Then
+                    If InStr(gszPelmeNixServiceUrl.ToLower(), "https:") > 0 Then
                         bGIUseWebService = True
                     Else
                         bGIUseWebService = False
