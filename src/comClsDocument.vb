@@ -259,12 +259,12 @@ Public Class comClsDocument
     Private Sub GetPelmeNixToken()
         Try
             If szGPelmenixToken = "" Then
-                Dim GetToken As New ObteRa.PelmeNixService.clsToken
-                GetToken.IPAddress = EncryptString(GetIPAddress(), EncryptionString)
-                GetToken.UserName = EncryptString(gszUserID, EncryptionString)
-                GetToken.Password = EncryptString(gszPassword, EncryptionString)
-                GetToken.ConnectionString = EncryptString(gszPelmeNixServiceConnectionString, EncryptionString)
-                szGPelmenixToken = gPelmeNixService.CreateToken(GetToken)
+                Dim oToken As New ObteRa.PelmeNixService.clsToken
+                oToken.IPAddress = EncryptString(GetIPAddress(), EncryptionString)
+                oToken.UserName = EncryptString(gszUserID, EncryptionString)
+                oToken.Password = EncryptString(gszPassword, EncryptionString)
+                oToken.ConnectionString = EncryptString(gszPelmeNixServiceConnectionString, EncryptionString)
+                szGPelmenixToken = gPelmeNixService.CreateToken(oToken)
             End If
         Catch ex As Exception
             DisplayError(ex, "", "")
@@ -286,12 +286,9 @@ Public Class comClsDocument
             End If
 
 
-            Dim str As String = szString
-
-            If Left(str, 23) = "<?xml version=''1.0''?>" Then
-                str = szString.Replace("''", "'")
+            If Left(szString, 23) = "<?xml version=''1.0''?>" Then
+                szString = szString.Replace("''", "'")
             End If
-            szString = str
 
             Return szString
         End Get
@@ -510,7 +507,7 @@ Public Class comClsDocument
             Return m_DocumentFields.bRequiresApproval
         End Get
         Set(ByVal Value As Boolean)
-            m_DocumentFields.bRequiresApproval = IIf(Value, True, False)
+            m_DocumentFields.bRequiresApproval = Value
         End Set
     End Property
 
@@ -721,7 +718,7 @@ Public Class comClsDocument
                     .Append("INNER JOIN DocumentLink DL ON DL.DocQualifierID = CAST(Appointment.ID as varchar(20))").AppendLine()
                     .AppendFormat("WHERE Documentlink.DocCatID = {0})", CInt(Doc_Category_Type.Charts)).AppendLine()
                     .AppendFormat("AND Documentlink.DocCatID = {0} AND Documentlink.DocQualifierID = '{1}'))", CInt(Doc_Category_Type.Demographics), szSearchstring.nPatientID).AppendLine()
-                    .AppendFormat("AND RevisionID = 0", New Object() {}).AppendLine()
+                    .Append("AND RevisionID = 0").AppendLine()
                     Select Case Form_Mode
                         Case = Public_Or_Private_Mode.IsPrivate
                             szSql.Append("AND IsPrivate = 1").AppendLine()
@@ -760,7 +757,7 @@ Public Class comClsDocument
                     .Append("INNER JOIN DocumentLink DL ON DL.DocQualifierID = CAST(Appointment.ID as varchar(20))").AppendLine()
                     .AppendFormat("WHERE Documentlink.DocCatID = {0})", CInt(Doc_Category_Type.Charts)).AppendLine()
                     .AppendFormat("AND Documentlink.DocCatID = {0} AND Documentlink.DocQualifierID = '{1}'))", CInt(Doc_Category_Type.Demographics), szSearchstring.nPatientID).AppendLine()
-                    .AppendFormat("AND RevisionID = 0", New Object() {}).AppendLine()
+                    .Append("AND RevisionID = 0").AppendLine()
 
                 End With
 
@@ -780,7 +777,7 @@ Public Class comClsDocument
             End If
 
         Catch ex As Exception
-            MsgBox(ex.Message.ToString)
+            MsgBox(ex.Message)
             Return Nothing
         End Try
 
@@ -806,14 +803,14 @@ Public Class comClsDocument
 
                 End If
             ElseIf szSearchstring.nVisitID > 0 Then
-                Dim szSqlString, szSqlString1 As String
+                Dim szSqlString As String
 
-                szSqlString1 = "SELECT Document.DocID,DocumentLink.DocType,DocumentLink.DocQualifierID,DocFilename,DocumentLink.DocName,DocumentLink.DocLinkID,DocDate,DocScanDate,DocNote,Document.CreatedDate,Document.CreatedUser,Document.LastUpdateDate,LastUpdateUser,DocumentLink.DocLedgerPosition,CompanyType,DocumentXml.xmlstring,DocSourceType,EHRControlID,DocStatus,RequiresApproval,DocArchiveBatch.TargetPath,DocumentLink.IsLive, DocumentLink.RemovedFromLive, DocumentLink.SetAsLive,DocCurrentUser FROM Document Inner Join DocumentLink on Document.DocID = DocumentLink.DocID LEFT JOIN DocumentXml on Document.DocID = DocumentXml.DocID LEFT JOIN DocArchiveBatch ON Document.ArchiveBatchID = DocArchiveBatch.BatchID WHERE DocumentLink.DocQualifierID = '" & szSearchstring.nVisitID & "' AND DocumentLink.DocCatID = " & Doc_Category_Type.Charts & "AND RevisionID = 0"
+                szSqlString = "SELECT Document.DocID,DocumentLink.DocType,DocumentLink.DocQualifierID,DocFilename,DocumentLink.DocName,DocumentLink.DocLinkID,DocDate,DocScanDate,DocNote,Document.CreatedDate,Document.CreatedUser,Document.LastUpdateDate,LastUpdateUser,DocumentLink.DocLedgerPosition,CompanyType,DocumentXml.xmlstring,DocSourceType,EHRControlID,DocStatus,RequiresApproval,DocArchiveBatch.TargetPath,DocumentLink.IsLive, DocumentLink.RemovedFromLive, DocumentLink.SetAsLive,DocCurrentUser FROM Document Inner Join DocumentLink on Document.DocID = DocumentLink.DocID LEFT JOIN DocumentXml on Document.DocID = DocumentXml.DocID LEFT JOIN DocArchiveBatch ON Document.ArchiveBatchID = DocArchiveBatch.BatchID WHERE DocumentLink.DocQualifierID = '" & szSearchstring.nVisitID & "' AND DocumentLink.DocCatID = " & Doc_Category_Type.Charts & "AND RevisionID = 0"
 
-                GetDocumentTable = SQLSelectDT(szSqlString1, ObjectName, "GetDocumentTable")
+                GetDocumentTable = SQLSelectDT(szSqlString, ObjectName, "GetDocumentTable")
 
             ElseIf szSearchstring.nAppointID > 0 Then
-                Dim szSqlString, szSqlString1 As String
+                Dim szSqlString As String
 
                 szSqlString = "SELECT Document.DocID,DocumentLink.DocType,DocumentLink.DocQualifierID,DocFilename,DocumentLink.DocName,DocDate,DocScanDate,DocNote,Document.CreatedDate,Document.CreatedUser,Document.LastUpdateDate,LastUpdateUser,DocumentLink.DocLedgerPosition,CompanyType,DocumentXml.xmlstring,DocSourceType,EHRControlID,DocStatus,RequiresApproval,DocArchiveBatch.TargetPath,DocumentLink.IsLive, DocumentLink.RemovedFromLive, DocumentLink.SetAsLive,DocCurrentUser FROM Document Inner Join DocumentLink on Document.DocID = DocumentLink.DocID LEFT JOIN DocumentXml on Document.DocID = DocumentXml.DocID LEFT JOIN DocArchiveBatch ON Document.ArchiveBatchID = DocArchiveBatch.BatchID WHERE DocumentLink.DocQualifierID = '" & szSearchstring.nAppointID & "' AND DocumentLink.DocCatID = " & Doc_Category_Type.Appointments & "AND RevisionID = 0"
 
@@ -823,7 +820,7 @@ Public Class comClsDocument
                 Return Nothing
             End If
         Catch ex As Exception
-            MsgBox(ex.Message.ToString)
+            MsgBox(ex.Message)
             Return Nothing
         End Try
 
@@ -853,7 +850,7 @@ Public Class comClsDocument
                     .Append("WHERE IsLive = 1").AppendLine()
                     .AppendFormat("And DocCatID = {0}", CInt(Doc_Category_Type.Demographics)).AppendLine()
                     .AppendFormat("And DocumentLink.DocQualifierID = {0}", szSearchstring.nPatientID)
-                    .AppendFormat("AND RevisionID = 0", New Object() {}).AppendLine()
+                    .Append("AND RevisionID = 0").AppendLine()
                 End With
 
                 GetLiveDocumentTable = SQLSelectDT(szSQLstring.ToString, ObjectName, "GetLiveDocumentTable")
@@ -863,7 +860,7 @@ Public Class comClsDocument
             End If
 
         Catch ex As Exception
-            MsgBox(ex.Message.ToString)
+            MsgBox(ex.Message)
             Return Nothing
         End Try
 
@@ -937,7 +934,7 @@ Public Class comClsDocument
                     If Not Right(m_DocumentFields.szDocumentPath, 1) = "\" Then
                         m_DocumentFields.szDocumentPath = m_DocumentFields.szDocumentPath & "\"
                     End If
-                    m_DocumentFields.bRequiresApproval = IIf(Val(dr("RequiresApproval").ToString) = 1, True, False)
+                    m_DocumentFields.bRequiresApproval = Val(dr("RequiresApproval").ToString) = 1
 
                     m_DocumentFields.nOriginalID = Val(dr("OriginalID").ToString)
                     m_DocumentFields.nRevisionID = Val(dr("RevisionID").ToString)
@@ -948,7 +945,7 @@ Public Class comClsDocument
                     m_DocumentFields.szCompressedPrefix = dr("CompressedPrefix").ToString
                     m_DocumentFields.szCompressedSuffix = dr("CompressedSuffix").ToString
                     m_DocumentFields.nCompressionEncrypted = Val(dr("CompressionEncrypted").ToString)
-                    m_DocumentFields.bIsLive = IIf(Val(dr("IsLive").ToString) > 0, True, False)
+                    m_DocumentFields.bIsLive = Val(dr("IsLive").ToString) > 0
                     m_DocumentFields.szRemovedFromLive = dr("RemovedFromLive").ToString
                     m_DocumentFields.szSetAsLive = dr("SetAsLive").ToString
 
@@ -974,7 +971,7 @@ Public Class comClsDocument
                 End If
             End Try
         Catch ex As Exception
-            MsgBox(ex.Message.ToString)
+            MsgBox(ex.Message)
             Return False
         End Try
 
@@ -1064,7 +1061,7 @@ Public Class comClsDocument
 
 
             Dim szSql As New StringBuilder
-            Dim nDocumentFilename As String = Nothing
+            Dim szDocumentFilename As String = Nothing
             If DocumentID > 0 Then
 
                 With szSql
@@ -1077,7 +1074,7 @@ Public Class comClsDocument
                 Try
                     If Not dt Is Nothing Then
                         For Each dr In dt.Rows
-                            nDocumentFilename = dr("DocFileName").ToString
+                            szDocumentFilename = dr("DocFileName").ToString
                         Next
                     End If
                 Finally
@@ -1086,7 +1083,7 @@ Public Class comClsDocument
                     End If
 
                 End Try
-                Return nDocumentFilename
+                Return szDocumentFilename
             Else
                 Return Nothing
             End If
@@ -1139,7 +1136,7 @@ Public Class comClsDocument
             sztemp = sztemp & "." & Replace(szFileExt, ".", "")
         ElseIf Not m_DocumentFields.szDocumentFileName = "" Then
             If Path.GetExtension(m_DocumentFields.szDocumentFileName) = ".gz" Then
-                Dim szReturn As String = m_DocumentFields.szDocumentFileName.ToString.Substring(0, (m_DocumentFields.szDocumentFileName.ToString.LastIndexOf(".")))
+                Dim szReturn As String = m_DocumentFields.szDocumentFileName.Substring(0, m_DocumentFields.szDocumentFileName.LastIndexOf("."))
                 szReturn = Path.GetExtension(szReturn)
                 sztemp = sztemp & szReturn & Path.GetExtension(m_DocumentFields.szDocumentFileName)
             Else
@@ -1161,10 +1158,10 @@ Public Class comClsDocument
 
                 Do
                     GetPelmeNixToken()
-                    Dim cResult As String = gPelmeNixService.RenameDocument(szGPelmenixToken, m_DocumentFields.szDocumentPath & m_DocumentFields.szDocumentFileName, m_DocumentFields.szDocumentPath & sztemp)
+                    Dim szResult As String = gPelmeNixService.RenameDocument(szGPelmenixToken, m_DocumentFields.szDocumentPath & m_DocumentFields.szDocumentFileName, m_DocumentFields.szDocumentPath & sztemp)
 
                     ' update the DB with the new filename
-                    If cResult Then
+                    If szResult Then
                         m_DocumentFields.szDocumentFileName = sztemp
                         If UpdateDocument() Then
 
@@ -1241,7 +1238,7 @@ Public Class comClsDocument
     '****************************************************
     Public Function GetDocumentFilename(ByRef szFileExt As String, ByVal LocCode As String) As String
         ' Get DocumentFilename
-        Dim szNewDocFilename, szDocumentPart, sznDocumentID As String
+        Dim szNewDocFilename, szDocumentPart As String
         Try
             szNewDocFilename = Nothing
 
@@ -1319,7 +1316,7 @@ Public Class comClsDocument
                     CheckImageSize = True
                 End If
             Catch ex As Exception
-                DisplayError(ex, "Loc1", szSQLstring.ToString)
+                DisplayError(ex, "Loc1", szSQLstring)
                 Exit Function
             Finally
                 sc.Close()
@@ -1780,10 +1777,10 @@ Public Class comClsDocument
                     Dim szEnriched As String = GetTempFileName(".htm")
 
                     'write it to a file from the Document record
-                    Dim QW As New System.IO.StreamWriter(szEnriched, False, Encoding.Unicode)
+                    Dim sw As New System.IO.StreamWriter(szEnriched, False, Encoding.Unicode)
 
-                    QW.Write(szHtml)
-                    QW.Close()
+                    sw.Write(szHtml)
+                    sw.Close()
 
                     szSourceFileName = szEnriched
 
@@ -2359,7 +2356,7 @@ Public Class comClsDocument
             Call SQLDelete(szSQLstring, "DocumentLink", "Delete DocumentLink with ID " & DocLinkID, DocLinkID.ToString, 0, ObjectName, "UnlinkDocument")
             Return True
         Catch ex As Exception
-            DisplayError(ex, "Loc1", szSQLstring.ToString)
+            DisplayError(ex, "Loc1", szSQLstring)
             Return False
         End Try
 
