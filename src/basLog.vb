@@ -8,8 +8,8 @@ Module basLog
     ''' which may be IPv4 or IPv6.
     ''' </summary>
     Private host As System.Net.IPHostEntry = System.Net.Dns.GetHostEntry(System.Net.Dns.GetHostName)
-    Private szMachineIP As String = host.AddressList.GetValue(0).ToString()
-    Private szMachineName As String = host.HostName.ToString
+    Private szMachineIP As String = host.AddressList(0).ToString()
+    Private szMachineName As String = host.HostName
 
     ''' <summary>
     ''' This machine's address, as the log rows carry it.

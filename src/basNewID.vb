@@ -68,7 +68,7 @@ Module basNewID
 
             Catch ex As Exception
 
-                DisplayError(ex, "", SQL.ToString())
+                DisplayError(ex, "", SQL)
                 GetNewID = -1
 
             Finally
@@ -137,7 +137,7 @@ Module basNewID
         Catch ex As Exception
 
             If dr IsNot Nothing Then dr.Close()
-            DisplayError(ex, "", SQL.ToString())
+            DisplayError(ex, "", SQL)
             GetNewID = -1
         End Try
     End Function

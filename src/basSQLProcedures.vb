@@ -967,40 +967,37 @@ Module basSQLProcedures
 
             Dim objConnection As New SqlConnection(gszConnectionstring)
 
-                Do
-                    Try
-                        If objConnection.State <> ConnectionState.Open Then
-                            objConnection.Open()
-                        End If
-                        ' A new command is made on each pass. The retry reruns the same SQL text
-                        ' immediately.
-                        Dim CMD As New SqlCommand(SQL, objConnection)
+            Do
+                Try
+                    If objConnection.State <> ConnectionState.Open Then
+                        objConnection.Open()
+                    End If
+                    ' A new command is made on each pass. The retry reruns the same SQL text
+                    ' immediately.
+                    Dim CMD As New SqlCommand(SQL, objConnection)
 
-                        Dim r As SqlDataReader
-                        ' The reader keeps the connection open and closes it when it is closed.
-                        r = CMD.ExecuteReader(CommandBehavior.CloseConnection)
+                    ' The reader keeps the connection open and closes it when it is closed.
+                    'Return record(s)
+                    Return CMD.ExecuteReader(CommandBehavior.CloseConnection)
 
-                        'Return record(s)
-                        Return r
+                Catch ex As Exception
+                    'attempt error recovery
+                    'Error handling logic resides here, try X number times, after which displays error to user
+                    If _Iter < 1 Then
+                        _Iter = _Iter + 1
+                        objConnection.Close()
+                    Else
+                        'Loc1
+                        objConnection.Close()
+                        ' Reported with the Loc1 label and the SQL text only.
+                        basError.DisplayError(ex, "Loc1", SQL.ToString)
 
-                    Catch ex As Exception
-                        'attempt error recovery
-                        'Error handling logic resides here, try X number times, after which displays error to user
-                        If _Iter < 1 Then
-                            _Iter = _Iter + 1
-                            objConnection.Close()
-                        Else
-                            'Loc1
-                            objConnection.Close()
-                            ' Reported with the Loc1 label and the SQL text only.
-                            basError.DisplayError(ex, "Loc1", SQL.ToString)
+                        Return Nothing
+                        'Error code displayed to user for the second and final time!
+                    End If
+                End Try
 
-                            Return Nothing
-                            'Error code displayed to user for the second and final time!
-                        End If
-                    End Try
-
-                Loop
+            Loop
         Catch ex As Exception
             basError.DisplayError(ex, "", "")
             Return Nothing
@@ -1024,36 +1021,33 @@ Module basSQLProcedures
 
             Dim objConnection As New SqlConnection(gszConnectionstring)
 
-                Do
-                    Try
-                        If objConnection.State <> ConnectionState.Open Then
-                            objConnection.Open()
-                        End If
-                        Dim CMD As New SqlCommand(SQL, objConnection)
+            Do
+                Try
+                    If objConnection.State <> ConnectionState.Open Then
+                        objConnection.Open()
+                    End If
+                    Dim CMD As New SqlCommand(SQL, objConnection)
 
-                        Dim r As SqlDataReader
-                        ' The reader keeps the connection open and closes it when it is closed.
-                        r = CMD.ExecuteReader(CommandBehavior.CloseConnection)
+                    ' The reader keeps the connection open and closes it when it is closed.
+                    'Return record(s)
+                    Return CMD.ExecuteReader(CommandBehavior.CloseConnection)
 
-                        'Return record(s)
-                        Return r
+                Catch ex As Exception
+                    'attempt error recovery
+                    'Error handling logic resides here, try X number times, after which displays error to user
+                    If _Iter < 1 Then
+                        _Iter = _Iter + 1
+                        objConnection.Close()
+                    Else
+                        'Loc1
+                        basError.DisplayError(ex, "Loc1", SQL.ToString)
+                        objConnection.Close()
+                        Return Nothing
+                        'Error code displayed to user for the second and final time!
+                    End If
+                End Try
 
-                    Catch ex As Exception
-                        'attempt error recovery
-                        'Error handling logic resides here, try X number times, after which displays error to user
-                        If _Iter < 1 Then
-                            _Iter = _Iter + 1
-                            objConnection.Close()
-                        Else
-                            'Loc1
-                            basError.DisplayError(ex, "Loc1", SQL.ToString)
-                            objConnection.Close()
-                            Return Nothing
-                            'Error code displayed to user for the second and final time!
-                        End If
-                    End Try
-
-                Loop
+            Loop
         Catch ex As Exception
             basError.DisplayError(ex, "", "")
             Return Nothing

@@ -19,19 +19,19 @@ Public Module basTempFiles
     End Function
 
     Public Function DeleteTempFiles() As Boolean
-        Dim lbTest As Boolean
+        Dim lbDeleted As Boolean
 
         ' Failures are swallowed. Returns True if any delete returned normally, and that includes
         ' names of files that were never created.
         For Each szTempFile As String In oTempFiles
             Try
                 File.Delete(szTempFile)
-                lbTest = True
+                lbDeleted = True
             Catch ex As Exception
 
             End Try
         Next
-        Return lbTest
+        Return lbDeleted
     End Function
 
     Public Function GetTempFileName() As String

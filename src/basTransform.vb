@@ -76,8 +76,8 @@ Module basTransform
     Public Function ApplyStylesheet(ByVal Document As XmlDocument, ByVal Stylesheet As XslCompiledTransform) As String
         Try
             Dim ms As New IO.MemoryStream()
-            Dim reader As XmlTextWriter = New XmlTextWriter(ms, Encoding.UTF8)
-            Stylesheet.Transform(Document, reader)
+            Dim writer As XmlTextWriter = New XmlTextWriter(ms, Encoding.UTF8)
+            Stylesheet.Transform(Document, writer)
             ms.Position = 0
             Dim data As Byte() = New Byte(ms.Length - 1) {}
             ms.Read(data, 0, Convert.ToInt32(ms.Length))

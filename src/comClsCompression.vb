@@ -24,15 +24,15 @@ Public Class comClsCompression
 
   Public Function CompressFile(szFileName As String, Encrypt_Key As String) As String
     Try
-      Dim FiToArquive As New System.IO.FileInfo(szFileName)
+      Dim fileToCompress As New System.IO.FileInfo(szFileName)
       ' The source is opened before the checks, so a missing or locked file throws even if it
       ' would be skipped.
-      Using originFileStream As FileStream = FiToArquive.OpenRead
+      Using originFileStream As FileStream = fileToCompress.OpenRead
         ' The ".gz" test is case-sensitive. Skipped files return "".
-        If (System.IO.File.GetAttributes(FiToArquive.FullName) And System.IO.FileAttributes.Hidden) _
-            <> System.IO.FileAttributes.Hidden And FiToArquive.Extension <> ".gz" Then
+        If (System.IO.File.GetAttributes(fileToCompress.FullName) And System.IO.FileAttributes.Hidden) _
+            <> System.IO.FileAttributes.Hidden And fileToCompress.Extension <> ".gz" Then
           ' An existing ".gz" of the same name is overwritten.
-          Using compressedFileStream As FileStream = System.IO.File.Create(FiToArquive.FullName + ".gz")
+          Using compressedFileStream As FileStream = System.IO.File.Create(fileToCompress.FullName + ".gz")
             Using compressionStream As GZipStream = New GZipStream(compressedFileStream, CompressionMode.Compress)
 
               If Not Encrypt_Key = "" Then
@@ -41,7 +41,7 @@ Public Class comClsCompression
               End If
               ' Leaving the Using blocks disposes the gzip stream, which writes its trailer,
               ' before the caller gets the path.
-              Return FiToArquive.FullName + ".gz"
+              Return fileToCompress.FullName + ".gz"
             End Using
           End Using
         Else

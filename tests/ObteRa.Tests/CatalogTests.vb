@@ -1,5 +1,4 @@
-' Jobs 12, 13 and 14 (document categories, menus and types), global and per operator, against the SQL
-' Server stand-in.
+' Document categories, menus and types, global and per operator, against the SQL Server stand-in.
 Public Class CatalogTests
 
     Public Sub New()

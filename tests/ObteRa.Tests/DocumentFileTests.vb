@@ -1,5 +1,5 @@
-' Jobs 7, 8, 10 and 11 (file names, the folder image store, XSL rendering, annotations) against the SQL
-' Server stand-in, with the image store in a folder.
+' File names, the folder image store, XSL rendering and annotations against the SQL Server stand-in,
+' with the image store in a folder.
 Public Class DocumentFileTests
 
     Public Sub New()

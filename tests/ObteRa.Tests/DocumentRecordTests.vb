@@ -1,4 +1,4 @@
-' Jobs 2 to 6 (create, load, update, delete, find documents) against the SQL Server stand-in.
+' Creating, loading, updating, deleting and finding documents against the SQL Server stand-in.
 Public Class DocumentRecordTests
 
     Public Sub New()

@@ -1,4 +1,4 @@
-' Jobs that need no server: configuration, file names, icons, compression, temporary files.
+' What needs no server: configuration, file names, icons, compression, temporary files.
 <Assembly: CollectionBehavior(DisableTestParallelization:=True)>
 
 Public Class LibraryTests

@@ -1,4 +1,4 @@
-' Job 9: the image store through the PelmeNix stand-in (OBTERA_PELMENIX_URL, its store folder
+' The image store through the PelmeNix stand-in (OBTERA_PELMENIX_URL, its store folder
 ' OBTERA_PELMENIX_STORE), with the SQL Server stand-in for the rows.
 Public Class PelmeNixStoreTests
 
