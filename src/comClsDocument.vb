@@ -23,7 +23,7 @@ Public Class comClsDocument
 
 #End Region
 
-#Region "%The New() section "
+#Region "The New() section"
 
     Public Sub New()
         Try
